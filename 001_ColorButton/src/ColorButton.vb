@@ -11,6 +11,7 @@ Public Class ColorButton
     Property GradColor() As System.Drawing.Color
         Set(ByVal Value As System.Drawing.Color)
             BColor = Value
+            Invalidate()
         End Set
         Get
             Return BColor
@@ -21,7 +22,7 @@ Public Class ColorButton
         cd.Color = BColor
         ' Cancelling the dialog keeps the current colour.
         If cd.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            BColor = cd.Color
+            GradColor = cd.Color
         End If
     End Sub
 
