@@ -503,6 +503,18 @@ namespace testcontour
 
 		private void 保存SToolStripMenuItem_Click(System.Object sender, System.EventArgs e)
 		{
+			using (SaveFileDialog dialog = new SaveFileDialog { Filter = "PNG|*.png" })
+			{
+				if (dialog.ShowDialog(this) != DialogResult.OK)
+				{
+					return;
+				}
+				using (System.Drawing.Bitmap bmp = new System.Drawing.Bitmap(ContourPaint1.Width, ContourPaint1.Height))
+				{
+					ContourPaint1.DrawToBitmap(bmp, ContourPaint1.ClientRectangle);
+					bmp.Save(dialog.FileName, System.Drawing.Imaging.ImageFormat.Png);
+				}
+			}
 		}
 	}
 }

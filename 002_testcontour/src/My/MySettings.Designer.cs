@@ -42,7 +42,7 @@ namespace testcontour.My {
 	[global::System.Runtime.CompilerServices.CompilerGeneratedAttribute()]
 	[global::Microsoft.VisualBasic.CompilerServices.StandardModuleAttribute()]
 	internal sealed class MySettingsProperty {
-		[global::System.Diagnostics.Debugger.HiddenAttribute()]
+		[global::System.Diagnostics.DebuggerHiddenAttribute()]
 		[global::System.Diagnostics.DebuggerNonUserCodeAttribute()]
 		[global::System.Runtime.CompilerServices.CompilerGeneratedAttribute()]
 		[global::System.ComponentModel.Design.HelpKeywordAttribute("My.Settings")]
