@@ -24,6 +24,7 @@ Public Class ColorButton
         If cd.ShowDialog() = Windows.Forms.DialogResult.OK Then
             GradColor = cd.Color
         End If
+        cd.Dispose()
     End Sub
 
     Private Sub ColorButton_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
@@ -36,5 +37,6 @@ Public Class ColorButton
 
         e.Graphics.FillRectangle(sbrush, rect)
         e.Graphics.DrawRectangle(Pens.Black, rect)
+        sbrush.Dispose()
     End Sub
 End Class
