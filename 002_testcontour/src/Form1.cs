@@ -395,12 +395,10 @@ namespace testcontour
 				_关于AToolStripMenuItem = value;
 			}
 		}
-		private static System.Collections.ArrayList __ENCList = new System.Collections.ArrayList();
 		[System.Diagnostics.DebuggerNonUserCode()]
 		public Form1() : base()
 		{
 			Load += ContourTest_Load;
-			__ENCList.Add(new System.WeakReference(this));
 			//此调用是由窗体设计器所必需的。
 			InitializeComponent();
 		}
