@@ -422,19 +422,15 @@ namespace testcontour
 			this.ContourPaint1.Ymax = 1000;
 			this.ContourPaint1.nRows = 11;
 			//重新初始化网格点
-			this.ContourPaint1.GridPoint = new double[this.ContourPaint1.nRows - 1 + 1, this.ContourPaint1.nCols - 1 + 1];
+			this.ContourPaint1.GridPoint = new double[this.ContourPaint1.nRows, this.ContourPaint1.nCols];
 			int ii;
 			int jj;
-			string ss = "";
 			for (ii = 0; ii <= this.ContourPaint1.nRows - 1; ii++)
 			{
 				for (jj = 0; jj <= this.ContourPaint1.nCols - 1; jj++)
 				{
 					this.ContourPaint1.GridPoint[ii, jj] = Microsoft.VisualBasic.VBMath.Rnd();
-					ss = ss + Microsoft.VisualBasic.Strings.FormatNumber(this.ContourPaint1.GridPoint[ii, jj], 2, Microsoft.VisualBasic.TriState.UseDefault, Microsoft.VisualBasic.TriState.UseDefault, Microsoft.VisualBasic.TriState.UseDefault) + "  ";
 				}
-
-				ss = ss + "\r\n";
 			}
 
 			this.ContourPaint1.ContourNames = new string[4];
