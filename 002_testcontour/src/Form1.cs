@@ -456,39 +456,37 @@ namespace testcontour
 		//初始绘图设置
 		void SetPropety()
 		{
-			var Cts = ContourPaint1;
 			this.ContourPaint1.InitialPaint();
 			this.ContourPaint1.ResetData();
 			//显示左侧轴标题
-			Cts.ContourPannel.Axes.LeftAxis.AxisTitle.TitleVisible = true;
+			this.ContourPaint1.ContourPannel.Axes.LeftAxis.AxisTitle.TitleVisible = true;
 			//显示下方坐标轴轴标题
-			Cts.ContourPannel.Axes.BottomAxis.AxisTitle.TitleVisible = true;
+			this.ContourPaint1.ContourPannel.Axes.BottomAxis.AxisTitle.TitleVisible = true;
 			//设置左侧轴标题
-			Cts.ContourPannel.Axes.LeftAxis.AxisTitle.TitleName = "Y轴";
+			this.ContourPaint1.ContourPannel.Axes.LeftAxis.AxisTitle.TitleName = "Y轴";
 			//设置下方坐标轴轴标题
-			Cts.ContourPannel.Axes.BottomAxis.AxisTitle.TitleName = "X轴";
+			this.ContourPaint1.ContourPannel.Axes.BottomAxis.AxisTitle.TitleName = "X轴";
 			//设置左侧坐标轴间隔
-			Cts.ContourPannel.Axes.LeftAxis.MainAxisScale.Increase = 500;
+			this.ContourPaint1.ContourPannel.Axes.LeftAxis.MainAxisScale.Increase = 500;
 			//显示左侧坐标轴刻度
-			Cts.ContourPannel.Axes.LeftAxis.MainAxisScale.ScaleVisible = true;
+			this.ContourPaint1.ContourPannel.Axes.LeftAxis.MainAxisScale.ScaleVisible = true;
 			//设置下方坐标轴间隔
-			Cts.ContourPannel.Axes.BottomAxis.MainAxisScale.Increase = 500;
+			this.ContourPaint1.ContourPannel.Axes.BottomAxis.MainAxisScale.Increase = 500;
 			//显示下方坐标轴刻度
-			Cts.ContourPannel.Axes.BottomAxis.MainAxisScale.ScaleVisible = true;
+			this.ContourPaint1.ContourPannel.Axes.BottomAxis.MainAxisScale.ScaleVisible = true;
 			//设置右侧坐标轴间隔
-			Cts.ContourPannel.Axes.RightAxis.MainAxisScale.Increase = 500;
+			this.ContourPaint1.ContourPannel.Axes.RightAxis.MainAxisScale.Increase = 500;
 			//不显示右侧坐标轴刻度
-			Cts.ContourPannel.Axes.RightAxis.MainAxisScale.ScaleVisible = false;
+			this.ContourPaint1.ContourPannel.Axes.RightAxis.MainAxisScale.ScaleVisible = false;
 			//设置上方坐标轴间隔
-			Cts.ContourPannel.Axes.TopAxis.MainAxisScale.Increase = 500;
+			this.ContourPaint1.ContourPannel.Axes.TopAxis.MainAxisScale.Increase = 500;
 			//不显示上方坐标轴刻度
-			Cts.ContourPannel.Axes.TopAxis.MainAxisScale.ScaleVisible = false;
+			this.ContourPaint1.ContourPannel.Axes.TopAxis.MainAxisScale.ScaleVisible = false;
 			//设置左侧坐标轴标签可见
-			Cts.ContourPannel.Axes.LeftAxis.AxisLabel.LabelVisible = true;
+			this.ContourPaint1.ContourPannel.Axes.LeftAxis.AxisLabel.LabelVisible = true;
 			//设置下侧坐标轴标签可见
-			Cts.ContourPannel.Axes.BottomAxis.AxisLabel.LabelVisible = true;
+			this.ContourPaint1.ContourPannel.Axes.BottomAxis.AxisLabel.LabelVisible = true;
 			Refresh();
-			Cts = null;
 		}
 
 		private void MenuStrip1_ItemClicked(System.Object sender, System.Windows.Forms.ToolStripItemClickedEventArgs e)
