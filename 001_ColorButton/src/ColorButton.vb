@@ -29,11 +29,10 @@ Public Class ColorButton
 
     Private Sub ColorButton_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
         Dim sbrush As System.Drawing.SolidBrush
-        Dim color1 As Color = BColor
         ' Swatch is 30 px wide, inset 5 px at top and bottom; a 23 px tall button gives a 13 px
         ' tall swatch.
         Dim rect As New Rectangle(5, 5, 30, Me.Height - 10)
-        sbrush = New System.Drawing.SolidBrush(color1)
+        sbrush = New System.Drawing.SolidBrush(BColor)
 
         e.Graphics.FillRectangle(sbrush, rect)
         e.Graphics.DrawRectangle(Pens.Black, rect)
