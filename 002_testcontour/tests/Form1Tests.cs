@@ -130,7 +130,8 @@ public class Form1Tests
 	static void ChangesInTheSettingsDialogShowOnThePlot(Form1 f, Action open)
 	{
 		ContourPannel pannel = f.ContourPaint1.ContourPannel;
-		int before = Count(Render(f.ContourPaint1), new Rectangle(f.ContourPaint1.Width - M + 1, 0, M - 1, f.ContourPaint1.Height), Color.Black);
+		Rectangle rightMargin = new Rectangle(f.ContourPaint1.Width - M + 1, 0, M - 1, f.ContourPaint1.Height);
+		int before = Count(Render(f.ContourPaint1), rightMargin, Color.Black);
 		int paints = 0;
 		f.ContourPaint1.Paint += (s, e) => paints++;
 		object edited = null;
@@ -144,7 +145,7 @@ public class Form1Tests
 		f.ContourPaint1.Update();
 		Assert.Same(pannel, edited);
 		Assert.True(paints > 0);
-		Assert.True(Count(Render(f.ContourPaint1), new Rectangle(f.ContourPaint1.Width - M + 1, 0, M - 1, f.ContourPaint1.Height), Color.Black) > before);
+		Assert.True(Count(Render(f.ContourPaint1), rightMargin, Color.Black) > before);
 	}
 
 	[Fact]
